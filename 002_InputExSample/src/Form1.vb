@@ -322,7 +322,7 @@ Public Class Form1
                 '入力モード
                 Select Case cboInputMode.Text
                     Case "カンマなし数値"
-                        .inpExMode = InputEx.InputEx.eInputMode.NotCommaNumeric
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExNumber
                         .inpExRengeCheck = _
                             IIf(cboRangeCheck.Text = "する", True, False)
                         ' With range check on, these boxes already hold the numbers normalised
@@ -330,13 +330,13 @@ Public Class Form1
                         .inpExMinimum = txtMinimum.Text
                         .inpExMaximum = txtMaximum.Text
                     Case "カンマ付き数値"
-                        .inpExMode = InputEx.InputEx.eInputMode.IsCommaNumeric
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExNumberComma
                         .inpExRengeCheck = _
                             IIf(cboRangeCheck.Text = "する", True, False)
                         .inpExMinimum = txtMinimum.Text
                         .inpExMaximum = txtMaximum.Text
                     Case "計算式"
-                        .inpExMode = InputEx.InputEx.eInputMode.Expression
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExColculate
                         .inpExRengeCheck = _
                             IIf(cboRangeCheck.Text = "する", True, False)
                         .inpExMinimum = txtMinimum.Text
@@ -348,17 +348,17 @@ Public Class Form1
                         ' changes which value is sent.
                         .inpExRound = cboRound.SelectedIndex + 1
                     Case "短い日付"
-                        .inpExMode = InputEx.InputEx.eInputMode.ShortDate
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExSimpleDate
                     Case "長い日付"
-                        .inpExMode = InputEx.InputEx.eInputMode.LongDate
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExFullDate
                     Case "短い日付+時間"
-                        .inpExMode = InputEx.InputEx.eInputMode.ShortDateTime
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExSimpleDateTime
                     Case "長い日付+時間"
-                        .inpExMode = InputEx.InputEx.eInputMode.LongDateTime
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExFullDateTime
                     Case "文字列"
-                        .inpExMode = InputEx.InputEx.eInputMode.Text
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExString
                     Case "複数行文字列"
-                        .inpExMode = InputEx.InputEx.eInputMode.TextMultiLine
+                        .inpExMode = InputEx.InputEx.eInputMode.inpExMultilineString
                 End Select
 
                 '入力長
@@ -396,13 +396,13 @@ Public Class Form1
                 Select Case cboCharacterCasing.Text
                     Case "標準"
                         .inpExCharacterCasing = _
-                        InputEx.InputEx.eCharacterCast.NoSpecified
+                        InputEx.InputEx.eCharacterCast.inpExNomal
                     Case "大文字変換"
                         .inpExCharacterCasing = _
-                        InputEx.InputEx.eCharacterCast.Upper
+                        InputEx.InputEx.eCharacterCast.inpExUpper
                     Case "小文字変換"
                         .inpExCharacterCasing = _
-                        InputEx.InputEx.eCharacterCast.Lower
+                        InputEx.InputEx.eCharacterCast.inpExLower
                 End Select
 
                 '負の色
@@ -416,9 +416,9 @@ Public Class Form1
                 '   o 選択状態
                 '   o なし
                 If cboSelectText.Text = "なし" Then
-                    .inpExSelectText = InputEx.InputEx.eSign.No
+                    .inpExSelectText = InputEx.InputEx.eSign.inpExNo
                 Else
-                    .inpExSelectText = InputEx.InputEx.eSign.Yes
+                    .inpExSelectText = InputEx.InputEx.eSign.inpExYes
                 End If
 
                 '初期値
