@@ -1209,7 +1209,7 @@ Partial Public Class InputEx
                     If Int(dcmbuff).ToString.Length > usrInputSecialParamater.shtIntegerLength Then
                         e.Cancel = True
                     ElseIf usrInputSecialParamater.blnRengeCheck Then
-                        dblBuffer = fncNumericConvert(strBuffer)
+                        dblBuffer = dcmbuff * shtSign
                         If dblBuffer < usrInputSecialParamater.decMinimum OrElse _
                             usrInputSecialParamater.decMaximum < dblBuffer Then
                             e.Cancel = True

@@ -344,9 +344,9 @@ Public Class Form1
                         ' The base value text was normalised to a Decimal string during the check,
                         ' so it is 0 when the entry was not numeric.
                         .inpExBaseValue = txtBaseValue.Text
-                        ' The list order 四捨五入, 切捨て, 切上げ maps to 1, 2, 3, so reordering the list
-                        ' changes which value is sent.
-                        .inpExRound = cboRound.SelectedIndex + 1
+                        ' The list order 四捨五入, 切捨て, 切上げ maps to eRound 0, 1, 2, so reordering the
+                        ' list changes which value is sent.
+                        .inpExRound = cboRound.SelectedIndex
                     Case "短い日付"
                         .inpExMode = InputEx.InputEx.eInputMode.inpExSimpleDate
                     Case "長い日付"
