@@ -831,8 +831,7 @@ Partial Public Class InputEx
 
     ''' <summary>
     ''' Number modes edit only at the end of the text; arrow keys and clicks keep the caret there.
-    ''' Lengths are those of the displayed text, so a leading minus and any thousands separators
-    ''' count toward shtIntegerLength.
+    ''' Integer digits are counted without a leading minus and thousands separators.
     ''' </summary>
     Private Sub subNumericInput(ByVal strKeyChar As String)         '入力が数値コントロールのモードの場合のキー入力時トラップの処理
         Dim strMarea1 As String
@@ -890,7 +889,7 @@ Partial Public Class InputEx
                 End If
             Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
                 If usrBufferEidt.shtSelectLength Then                                           '入力された文字を整形
-                    strMarea1 = usrBufferEidt.strLeftString & usrBufferEidt.strRightString
+                    strMarea1 = (usrBufferEidt.strLeftString & usrBufferEidt.strRightString).Replace("-", "").Replace(",", "")
                     ' With a selection, the digit replaces it only if the remaining text is below
                     ' the limits.
                     shtBuffer = InStr(1, strMarea1, ".")
@@ -915,7 +914,7 @@ Partial Public Class InputEx
                             subFormatDisplay(usrBufferEidt.strBuffer & strKeyChar, True)
                             usrInputSecialParamater.blnTextChangeCompel = True
                         End If
-                    ElseIf usrBufferEidt.shtLength < usrInputSecialParamater.shtIntegerLength Then
+                    ElseIf usrBufferEidt.strBuffer.Replace("-", "").Replace(",", "").Length < usrInputSecialParamater.shtIntegerLength Then
                         subFormatDisplay(usrBufferEidt.strBuffer & strKeyChar, True)
                         usrInputSecialParamater.blnTextChangeCompel = True
                     End If

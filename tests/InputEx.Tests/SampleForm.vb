@@ -37,11 +37,12 @@ Public Class SampleForm
     End Sub
 
     ''' <summary>
-    ''' Types each character: a key down, then the character it gives.
+    ''' Types each character: a key down, then the character it gives. Punctuation goes down as
+    ''' one OEM key, since its key codes would read as Insert, Delete and the like.
     ''' </summary>
     Public Sub Type(ByVal strKeys As String)
         For Each chrKey As Char In strKeys
-            Send(&H100, AscW(Char.ToUpper(chrKey)))
+            Send(&H100, If(Char.IsLetterOrDigit(chrKey) OrElse chrKey <= " "c, AscW(Char.ToUpper(chrKey)), Keys.Oem8))
             Send(&H102, AscW(chrKey))
         Next
     End Sub
@@ -65,6 +66,61 @@ Public Class SampleForm
         Application.DoEvents()
         Return Not Form.InputEx1.ContainsFocus
     End Function
+
+    ''' <summary>
+    ''' The control's button and context menu item with the given text.
+    ''' </summary>
+    Public ReadOnly Property Button() As Button
+        Get
+            Return Form.InputEx1.Controls(0).Controls.OfType(Of Button).Single
+        End Get
+    End Property
+
+    Public Sub ClickMenu(ByVal strText As String)
+        Box.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = strText).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Does the action while a timer waits for the modal form it opens and hands that form to
+    ''' the answer, which closes it as a user would; returns what the answer read.
+    ''' </summary>
+    Public Shared Function Answer(ByVal action As Action, ByVal answerForm As Func(Of Form, String)) As String
+        Dim strRead As String = Nothing
+        Using tmrWait As New Timer With {.Interval = 100}
+            AddHandler tmrWait.Tick, _
+                Sub()
+                    Dim frmModal As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                    If frmModal IsNot Nothing Then
+                        tmrWait.Stop()
+                        strRead = answerForm(frmModal)
+                    End If
+                End Sub
+            tmrWait.Start()
+            action()
+        End Using
+        Return strRead
+    End Function
+
+    ''' <summary>
+    ''' Reads a message box's text and closes it with OK.
+    ''' </summary>
+    Public Shared Function CloseMessage(ByVal frmMessage As Form) As String
+        Dim strText As String = frmMessage.GetType().GetField("msgbox_text", _
+            BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmMessage)
+        frmMessage.Close()
+        Return strText
+    End Function
+
+    ''' <summary>
+    ''' Holds Shift down or lets it go, as the X11 keyboard driver records it.
+    ''' </summary>
+    Public Shared Sub HoldShift(ByVal blnDown As Boolean)
+        Dim objKeyboard As Object = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11") _
+            .GetField("Keyboard", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim bytState As Byte() = objKeyboard.GetType().GetField("key_state_table", _
+            BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(objKeyboard)
+        bytState(Keys.ShiftKey) = If(blnDown, &H80, 0)
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Form.Dispose()
