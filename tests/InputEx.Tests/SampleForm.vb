@@ -54,6 +54,14 @@ Public Class SampleForm
         Send(&H100, key)
     End Sub
 
+    ''' <summary>
+    ''' Ctrl+V: V goes down and gives character 22.
+    ''' </summary>
+    Public Sub CtrlV()
+        Send(&H100, Keys.V)
+        Send(&H102, 22)
+    End Sub
+
     Private Sub Send(ByVal intMessage As Integer, ByVal intParam As Integer)
         WndProcMethod.Invoke(Box, New Object() {Message.Create(Box.Handle, intMessage, New IntPtr(intParam), IntPtr.Zero)})
     End Sub
