@@ -189,15 +189,7 @@ Public Class JobTests
             s.Button.PerformClick()
             Assert.Equal("ボタンがクリックされました", s.Form.lblButtonClick.Text)
             s.Form.chkList.Checked = True
-            Dim strTitle As String = SampleForm.Answer(AddressOf s.Button.PerformClick, _
-                Function(frmList)
-                    Dim dgvList As DataGridView = frmList.Controls.OfType(Of DataGridView).Single
-                    dgvList.CurrentCell = dgvList.Rows(1).Cells(0)
-                    GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic) _
-                        .Invoke(dgvList, New Object() {New DataGridViewCellEventArgs(0, 1)})
-                    Return frmList.Text
-                End Function)
-            Assert.Equal("一覧表", strTitle)
+            Assert.Equal("一覧表", SampleForm.Answer(AddressOf s.Button.PerformClick, AddressOf SampleForm.DoubleClickHiragana))
             Assert.Equal(ImeMode.Hiragana, s.Form.InputEx1.inpExImeMode)
         End Using
     End Sub

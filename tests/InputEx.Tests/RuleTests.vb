@@ -206,14 +206,7 @@ Public Class RuleTests
             s.Apply("カンマなし数値")
             Assert.False(s.Button.Visible)
             s.Form.chkList.Checked = True
-            SampleForm.Answer(AddressOf s.Button.PerformClick, _
-                Function(frmList)
-                    Dim dgvList As DataGridView = frmList.Controls.OfType(Of DataGridView).Single
-                    dgvList.CurrentCell = dgvList.Rows(1).Cells(0)
-                    GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic) _
-                        .Invoke(dgvList, New Object() {New DataGridViewCellEventArgs(0, 1)})
-                    Return Nothing
-                End Function)
+            SampleForm.Answer(AddressOf s.Button.PerformClick, AddressOf SampleForm.DoubleClickHiragana)
             Assert.NotEqual(ImeMode.Hiragana, s.Form.InputEx1.inpExImeMode)
         End Using
     End Sub

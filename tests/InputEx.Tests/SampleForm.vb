@@ -120,6 +120,17 @@ Public Class SampleForm
     End Function
 
     ''' <summary>
+    ''' Double-clicks the list's second row, Hiragana, which closes it; returns the list's title.
+    ''' </summary>
+    Public Shared Function DoubleClickHiragana(ByVal frmList As Form) As String
+        Dim dgvList As DataGridView = frmList.Controls.OfType(Of DataGridView).Single
+        dgvList.CurrentCell = dgvList.Rows(1).Cells(0)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic) _
+            .Invoke(dgvList, New Object() {New DataGridViewCellEventArgs(0, 1)})
+        Return frmList.Text
+    End Function
+
+    ''' <summary>
     ''' Holds Shift down or lets it go, as the X11 keyboard driver records it.
     ''' </summary>
     Public Shared Sub HoldShift(ByVal blnDown As Boolean)
