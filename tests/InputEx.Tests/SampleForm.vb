@@ -13,6 +13,21 @@ Public Class SampleForm
 
     Public ReadOnly Form As New InputEx_Sample.Form1
 
+    <Runtime.InteropServices.DllImport("libX11")> _
+    Private Shared Function XOpenDisplay(ByVal ptrName As IntPtr) As IntPtr
+    End Function
+
+    ''' <summary>
+    ''' On a busy machine Mono's WinForms now and then fails to open the display at start, and
+    ''' cannot try again in the same process; a connection opened before it prevents that.
+    ''' </summary>
+    Shared Sub New()
+        For intTry As Integer = 1 To 50
+            If XOpenDisplay(IntPtr.Zero) <> IntPtr.Zero Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+    End Sub
+
     Public Sub New()
         Form.Show()
         Application.DoEvents()
