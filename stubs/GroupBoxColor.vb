@@ -29,7 +29,9 @@ Namespace Global.GroupboxColorProject
             End Using
             If Text.Length Then
                 Dim rctText As New Rectangle(8, 0, szText.Width, szText.Height)
-                e.Graphics.FillRectangle(New SolidBrush(BackColor), rctText)
+                Using brsBack As New SolidBrush(BackColor)
+                    e.Graphics.FillRectangle(brsBack, rctText)
+                End Using
                 TextRenderer.DrawText(e.Graphics, Text, Font, rctText, _
                                       IIf(Enabled, ForeColor, SystemColors.GrayText))
             End If

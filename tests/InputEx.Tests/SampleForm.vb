@@ -156,7 +156,13 @@ Public Class SampleForm
         bytState(Keys.ShiftKey) = If(blnDown, &H80, 0)
     End Sub
 
+    ''' <summary>
+    ''' Also runs the finalizers of the form's fonts now: libgdiplus frees a font that the finalizer
+    ''' thread deletes while the next test creates fonts twice, which aborts Mono.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         Form.Dispose()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 End Class
