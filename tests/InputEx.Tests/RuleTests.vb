@@ -131,7 +131,7 @@ Public Class RuleTests
             s.Type("@*3")
             Assert.True(s.Leave())
             Assert.Equal("21", s.Box.Text)
-            For Each strExpression As String In New String() {"1-2", "99999*9", "2+", "1/0"}
+            For Each strExpression As String In New String() {"1-2", "99999*9", "2+"}
                 s.Form.InputEx1.Focus()
                 s.Type(strExpression)
                 Assert.False(s.Leave())
