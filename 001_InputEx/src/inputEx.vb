@@ -127,6 +127,8 @@ Partial Public Class InputEx
     Public Sub New()
 
         InitializeComponent()
+        ' Mono's TextBox has a ContextMenu of its own, which it would show instead of ContextMenuStrip1.
+        txtInp.ContextMenu = Nothing
 
         ' Starts as an empty array, so the forbidden character loops run over nothing until a list
         ' is set.
@@ -743,6 +745,9 @@ Partial Public Class InputEx
             End Select
             ' Other modes let the TextBox delete and only mark the text as changed.
             usrInputSecialParamater.blnTextChangeCompel = True
+        ElseIf e.KeyCode = Keys.V And e.Control Then                                               'CTRL+Vを押した場合
+            ' Mono's TextBox would paste on the key itself; the paste is left to KeyPress's character 22.
+            e.Handled = True
         End If
     End Sub
 

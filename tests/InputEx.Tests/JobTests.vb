@@ -171,11 +171,11 @@ Public Class JobTests
             s.Type(vbCr)
             Assert.Same(s.Form.cmdGet, s.Form.ActiveControl)
             s.Form.InputEx1.Focus()
-            SampleForm.HoldShift(True)
+            SampleForm.HoldKey(Keys.ShiftKey, True)
             Try
                 s.Type(vbCr)
             Finally
-                SampleForm.HoldShift(False)
+                SampleForm.HoldKey(Keys.ShiftKey, False)
             End Try
             Assert.Same(s.Form.chkList, s.Form.ActiveControl)
         End Using

@@ -70,11 +70,16 @@ Public Class SampleForm
     End Sub
 
     ''' <summary>
-    ''' Ctrl+V: V goes down and gives character 22.
+    ''' Ctrl+V: with Control held, V goes down and gives character 22.
     ''' </summary>
     Public Sub CtrlV()
-        Send(&H100, Keys.V)
-        Send(&H102, 22)
+        HoldKey(Keys.ControlKey, True)
+        Try
+            Send(&H100, Keys.V)
+            Send(&H102, 22)
+        Finally
+            HoldKey(Keys.ControlKey, False)
+        End Try
     End Sub
 
     Private Sub Send(ByVal intMessage As Integer, ByVal intParam As Integer)
@@ -91,7 +96,7 @@ Public Class SampleForm
     End Function
 
     ''' <summary>
-    ''' The control's button and context menu item with the given text.
+    ''' The control's button.
     ''' </summary>
     Public ReadOnly Property Button() As Button
         Get
@@ -99,7 +104,23 @@ Public Class SampleForm
         End Get
     End Property
 
+    ''' <summary>
+    ''' Right-clicks the box (WM_CONTEXTMENU through its WndProc) and clicks the item in the menu
+    ''' that opened. Mono's own TextBox menu runs a loop until it closes, so another thread closes it.
+    ''' </summary>
     Public Sub ClickMenu(ByVal strText As String)
+        Dim mnuMono As ContextMenu = GetType(Control).GetField("context_menu", _
+            BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Box)
+        If mnuMono IsNot Nothing Then
+            Threading.ThreadPool.QueueUserWorkItem( _
+                Sub()
+                    Threading.Thread.Sleep(500)
+                    Box.BeginInvoke(Sub() GetType(ContextMenu).GetMethod("Hide", _
+                        BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(mnuMono, Nothing))
+                End Sub)
+        End If
+        Send(&H7B, 0)
+        Assert.True(Box.ContextMenuStrip.Visible, "InputEx's own menu did not open")
         Box.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = strText).PerformClick()
     End Sub
 
@@ -146,14 +167,14 @@ Public Class SampleForm
     End Function
 
     ''' <summary>
-    ''' Holds Shift down or lets it go, as the X11 keyboard driver records it.
+    ''' Holds a modifier key down or lets it go, as the X11 keyboard driver records it.
     ''' </summary>
-    Public Shared Sub HoldShift(ByVal blnDown As Boolean)
+    Public Shared Sub HoldKey(ByVal key As Keys, ByVal blnDown As Boolean)
         Dim objKeyboard As Object = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11") _
             .GetField("Keyboard", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
         Dim bytState As Byte() = objKeyboard.GetType().GetField("key_state_table", _
             BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(objKeyboard)
-        bytState(Keys.ShiftKey) = If(blnDown, &H80, 0)
+        bytState(key) = If(blnDown, &H80, 0)
     End Sub
 
     ''' <summary>
