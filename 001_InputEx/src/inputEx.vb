@@ -212,10 +212,10 @@ Partial Public Class InputEx
     Public Property inpExButtonName() As String                             'ボタンの文字列プロパティ
         Set(ByVal value As String)
             usrInputSecialParamater.strButtonName = value
-            InpExButton.Name = value
+            InpExButton.Text = value
         End Set
         Get
-            Return InpExButton.Name
+            Return InpExButton.Text
         End Get
     End Property
 
@@ -1139,7 +1139,8 @@ Partial Public Class InputEx
     End Sub
 
     ''' <summary>
-    ''' Setting e.Cancel keeps focus in the control. Empty text skips all checks.
+    ''' Setting e.Cancel keeps focus in the control. Empty text, or a date mask with no digit,
+    ''' skips all checks.
     ''' </summary>
     Private Sub InputEx_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Validating
         e.Cancel = False
@@ -1230,8 +1231,10 @@ Partial Public Class InputEx
 
             Case Else
                 strDateValue = subDateValueGet()
-                ' In date modes the mask without "_" must parse as a date. It is then rewritten in
-                ' the mode's format; otherwise leaving is cancelled.
+                ' In date modes a mask with no digit counts as empty text. Otherwise the mask
+                ' without "_" must parse as a date. It is then rewritten in the mode's format;
+                ' otherwise leaving is cancelled.
+                If Not strDateValue Like "*#*" Then Exit Sub
                 If IsDate(strDateValue) Then
                     If usrInputSecialParamater.eInputMode = eInputMode.inpExSimpleDate Then
                         txtInp.Text = CDate(strDateValue).ToString("yy/MM/dd")

@@ -596,7 +596,7 @@ Partial Class Form1
         '
         Me.InputEx1.inpExBaseValue = New Decimal(New Integer() {0, 0, 0, 0})
         Me.InputEx1.inpExButtonColor = System.Drawing.Color.Fuchsia
-        Me.InputEx1.inpExButtonName = "InpExButton"
+        Me.InputEx1.inpExButtonName = "..."
         Me.InputEx1.inpExButtonSize = CType(20, Short)
         Me.InputEx1.inpExCharacterCasing = InputEx.InputEx.eCharacterCast.inpExNomal
         Me.InputEx1.inpExImeMode = System.Windows.Forms.ImeMode.NoControl

@@ -46,6 +46,7 @@ Public Class JobTests
                 Assert.Equal(25, .inpExButtonSize)
                 Assert.Equal(Color.Blue, .inpExButtonColor)
                 Assert.Equal("cmdX", .inpExButtonName)
+                Assert.Equal("cmdX", s.Button.Text)
                 Assert.Equal("\,'".ToCharArray, .inpExInvalidCharacter)
                 Assert.Equal(Global.InputEx.InputEx.eCharacterCast.inpExUpper, .inpExCharacterCasing)
                 Assert.Equal(Color.Red, .inpExMinusNumberColor)
@@ -106,6 +107,8 @@ Public Class JobTests
             s.Form.cboSelectText.SelectedItem = "選択状態"
             s.Apply("短い日付")
             Assert.Equal("__/__/__", s.Box.Text)
+            Assert.True(s.Leave())
+            s.Form.InputEx1.Focus()
             s.Type("2413")
             Assert.Equal("24/1_/__", s.Box.Text)
             s.Type("205")
