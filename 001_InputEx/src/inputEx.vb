@@ -364,7 +364,7 @@ Partial Public Class InputEx
                     ' "1234.5". Text that is not numeric returns "0".
                     strValue = fncNumericConvert(strValue)
                     If fncDatabaseInvalidCharacterCheck(strValue) Then
-                        Return CStr(0)
+                        Return "0"
                     Else
                         Return strValue
                     End If
@@ -510,9 +510,9 @@ Partial Public Class InputEx
     Private Function fncRoundValue(ByVal dblRoundVal As Decimal, ByVal shtMode As Short) As Long    '丸め処理のリアライズ
         Select Case shtMode
             Case eRound.inpExRound      '四捨五入
-                Return Math.Sign(dblRoundVal) * Int(CDbl(System.Math.Abs(dblRoundVal)) + 0.5)
+                Return Math.Sign(dblRoundVal) * Int(System.Math.Abs(dblRoundVal) + 0.5)
             Case eRound.inpExRoundDown      '切捨て
-                Return CLng(Fix(dblRoundVal))
+                Return Fix(dblRoundVal)
             Case eRound.inpExRoundUp      '切上げ
                 Dim dblbuff As Decimal
                 dblbuff = System.Math.Abs(dblRoundVal)
@@ -585,9 +585,9 @@ Partial Public Class InputEx
 
         Select Case usrInputSecialParamater.eInputMode                              '入力形式はなにか群でテキストの設定
             Case eInputMode.inpExNumber, eInputMode.inpExNumberComma
-                txtInp.TextAlign = CInt(IIf(usrInputSecialParamater.eInputMode = eInputMode.inpExNumber, _
+                txtInp.TextAlign = IIf(usrInputSecialParamater.eInputMode = eInputMode.inpExNumber, _
                                                                          HorizontalAlignment.Left, _
-                                                                         HorizontalAlignment.Right))
+                                                                         HorizontalAlignment.Right)
                 dblBuffer = fncNumericConvert(strValue)
 
                 ' Integer digits of the magnitude and fraction digits after the dot; for example,
@@ -824,13 +824,13 @@ Partial Public Class InputEx
     Private Sub subResultEdit()                                                                     '編集法補助
         With txtInp
             usrBufferEidt.strBuffer = .Text
-            usrBufferEidt.shtLength = CShort(.TextLength)
-            usrBufferEidt.shtSelectLength = CShort(.SelectionLength)
+            usrBufferEidt.shtLength = .TextLength
+            usrBufferEidt.shtSelectLength = .SelectionLength
             usrBufferEidt.strSelectString = .SelectedText
             usrBufferEidt.strLeftString = usrBufferEidt.strBuffer.Substring(0, .SelectionStart)
             usrBufferEidt.strRightString = usrBufferEidt.strBuffer.Substring(.SelectionStart + usrBufferEidt.shtSelectLength, _
                                                                             usrBufferEidt.shtLength - .SelectionStart - usrBufferEidt.shtSelectLength)
-            usrBufferEidt.shtCurosor = CShort(.SelectionStart)
+            usrBufferEidt.shtCurosor = .SelectionStart
         End With
     End Sub
 
