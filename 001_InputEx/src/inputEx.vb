@@ -274,21 +274,21 @@ Partial Public Class InputEx
     Public Property inpExLength() As Decimal                                'ナンバーコントロールの場合文字列の大きさ整数部分+小数部分
         Set(ByVal value As Decimal)
 
-            Dim strInputDate As String()
+            Dim strInputData As String()
             Dim shtBuffer As Short
-            strInputDate = Split(value, ".")
+            strInputData = Split(value, ".")
 
             ' An integer part of 15001 or more in magnitude is ignored and the previous settings
             ' stay, which keeps the count inside Short.
-            If Math.Abs(fncNumericConvert(strInputDate(0))) < 15001 Then
+            If Math.Abs(fncNumericConvert(strInputData(0))) < 15001 Then
                 With usrInputSecialParamater
-                    shtBuffer = fncNumericConvert(strInputDate(0))              '数値変換して桁あふれだと気持ち悪いので
+                    shtBuffer = fncNumericConvert(strInputData(0))              '数値変換して桁あふれだと気持ち悪いので
                     .blnMinusInput = IIf(shtBuffer < 0, True, False)
                     .shtIntegerLength = Int(Math.Abs(shtBuffer))
-                    If strInputDate.Length = 1 Then
+                    If strInputData.Length = 1 Then
                         .shtFloatLength = 0
                     Else
-                        .shtFloatLength = fncNumericConvert(strInputDate(1))    '数値変換して桁あふれだと気持ち悪いので
+                        .shtFloatLength = fncNumericConvert(strInputData(1))    '数値変換して桁あふれだと気持ち悪いので
                     End If
                 End With
             End If
@@ -507,19 +507,19 @@ Partial Public Class InputEx
     ''' inpExRoundDown cuts toward zero (-2.7 to -2) and inpExRoundUp goes away from zero (2.1 to 3,
     ''' -2.1 to -3). Any other mode returns 0.
     ''' </summary>
-    Private Function fncRoundValue(ByVal dblRoundVal As Decimal, ByVal shtMode As Short) As Long    '丸め処理のリアライズ
+    Private Function fncRoundValue(ByVal decRoundVal As Decimal, ByVal shtMode As Short) As Long    '丸め処理のリアライズ
         Select Case shtMode
             Case eRound.inpExRound      '四捨五入
-                Return Math.Sign(dblRoundVal) * Int(System.Math.Abs(dblRoundVal) + 0.5)
+                Return Math.Sign(decRoundVal) * Int(System.Math.Abs(decRoundVal) + 0.5)
             Case eRound.inpExRoundDown      '切捨て
-                Return Fix(dblRoundVal)
+                Return Fix(decRoundVal)
             Case eRound.inpExRoundUp      '切上げ
-                Dim dblbuff As Decimal
-                dblbuff = System.Math.Abs(dblRoundVal)
-                If Int(dblbuff) = dblbuff Then
-                    Return Math.Sign(dblRoundVal) * Int(dblbuff)
+                Dim decbuff As Decimal
+                decbuff = System.Math.Abs(decRoundVal)
+                If Int(decbuff) = decbuff Then
+                    Return Math.Sign(decRoundVal) * Int(decbuff)
                 Else
-                    Return Math.Sign(dblRoundVal) * (Int(dblbuff) + 1)
+                    Return Math.Sign(decRoundVal) * (Int(decbuff) + 1)
                 End If
         End Select
     End Function
@@ -532,7 +532,7 @@ Partial Public Class InputEx
     ''' repeated.
     ''' </summary>
     Private Sub subFormatDisplay(ByVal strBuffer As String, Optional ByVal bln As Boolean = True)  'フォーマットされた文字列の整形作業中のコントロールへの表示
-        Dim dblBuffer As Decimal
+        Dim decBuffer As Decimal
         Dim strMarea1 As String
         Dim shtMinus As Short
         Dim shtPeriod As Short
@@ -547,8 +547,8 @@ Partial Public Class InputEx
                 If strBuffer.Length - shtMinus < 4 Then
                     strMarea1 = strBuffer
                 Else
-                    dblBuffer = fncNumericConvert(strBuffer)                'セパレータ無しの表示
-                    strMarea1 = IIf(shtMinus <> 0, "-", "") & Math.Abs(Fix(dblBuffer)).ToString("#,##0")
+                    decBuffer = fncNumericConvert(strBuffer)                'セパレータ無しの表示
+                    strMarea1 = IIf(shtMinus <> 0, "-", "") & Math.Abs(Fix(decBuffer)).ToString("#,##0")
                     shtPeriod = InStr(1, strBuffer, ".")
                     If shtPeriod <> 0 Then
                         strPeriod = strBuffer.Substring(shtPeriod - 1, strBuffer.Length - shtPeriod + 1)
@@ -581,19 +581,19 @@ Partial Public Class InputEx
     Private Sub subTextBoxInitializeAndFormatingDisplay(ByVal strValue As String)    'テキストボックスを初期化して、デフォルトの値が制約に従っていればフォーマットを行った後に表示を行う
         Dim shtLength(1) As Short
         Dim strMinusCheck As String
-        Dim dblBuffer As Decimal
+        Dim decBuffer As Decimal
 
         Select Case usrInputSecialParamater.eInputMode                              '入力形式はなにか群でテキストの設定
             Case eInputMode.inpExNumber, eInputMode.inpExNumberComma
                 txtInp.TextAlign = IIf(usrInputSecialParamater.eInputMode = eInputMode.inpExNumber, _
                                                                          HorizontalAlignment.Left, _
                                                                          HorizontalAlignment.Right)
-                dblBuffer = fncNumericConvert(strValue)
+                decBuffer = fncNumericConvert(strValue)
 
                 ' Integer digits of the magnitude and fraction digits after the dot; for example,
                 ' -123.45 gives 3 and 2, and 0.5 counts one integer digit.
-                shtLength(0) = CStr(Int(Math.Abs(dblBuffer))).Length                '整数部の長さプロパティと比較小数点以下も同様
-                strMinusCheck = CStr(dblBuffer)
+                shtLength(0) = CStr(Int(Math.Abs(decBuffer))).Length                '整数部の長さプロパティと比較小数点以下も同様
+                strMinusCheck = CStr(decBuffer)
                 shtLength(1) = InStr(1, strMinusCheck, ".")
                 If shtLength(1) <> 0 Then
                     shtLength(1) = strMinusCheck.Length - shtLength(1)
@@ -601,7 +601,7 @@ Partial Public Class InputEx
 
                 If strValue = "" Then                                               'デフォルトが未設定
                     subFormatDisplay("", False)
-                ElseIf Not usrInputSecialParamater.blnMinusInput AndAlso dblBuffer < 0 Then 'デフォルト値がマイナスなのにマイナス許容でない時
+                ElseIf Not usrInputSecialParamater.blnMinusInput AndAlso decBuffer < 0 Then 'デフォルト値がマイナスなのにマイナス許容でない時
                     subFormatDisplay("", False)
                 ElseIf usrInputSecialParamater.shtIntegerLength < shtLength(0) OrElse usrInputSecialParamater.shtFloatLength < shtLength(1) Then
                     subFormatDisplay("", False)
@@ -1145,7 +1145,7 @@ Partial Public Class InputEx
     Private Sub InputEx_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Validating
         e.Cancel = False
         Dim strBuffer As String = txtInp.Text
-        Dim dblBuffer As Decimal
+        Dim decBuffer As Decimal
         Dim strDateValue As String
 
         If strBuffer.Length < 1 Then Exit Sub
@@ -1153,10 +1153,10 @@ Partial Public Class InputEx
             Case eInputMode.inpExNumber, eInputMode.inpExNumberComma
 
                 If usrInputSecialParamater.blnRengeCheck Then
-                    dblBuffer = fncNumericConvert(strBuffer)
+                    decBuffer = fncNumericConvert(strBuffer)
                     ' Bounds are inclusive and are applied only when inpExRengeCheck is set.
-                    If dblBuffer < usrInputSecialParamater.decMinimum OrElse _
-                        usrInputSecialParamater.decMaximum < dblBuffer Then
+                    If decBuffer < usrInputSecialParamater.decMinimum OrElse _
+                        usrInputSecialParamater.decMaximum < decBuffer Then
                         e.Cancel = True
                         Exit Sub
                     End If
@@ -1214,9 +1214,9 @@ Partial Public Class InputEx
                     If Int(dcmbuff).ToString.Length > usrInputSecialParamater.shtIntegerLength Then
                         e.Cancel = True
                     ElseIf usrInputSecialParamater.blnRengeCheck Then
-                        dblBuffer = dcmbuff * shtSign
-                        If dblBuffer < usrInputSecialParamater.decMinimum OrElse _
-                            usrInputSecialParamater.decMaximum < dblBuffer Then
+                        decBuffer = dcmbuff * shtSign
+                        If decBuffer < usrInputSecialParamater.decMinimum OrElse _
+                            usrInputSecialParamater.decMaximum < decBuffer Then
                             e.Cancel = True
                         End If
                     End If
